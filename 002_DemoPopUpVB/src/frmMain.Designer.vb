@@ -26,19 +26,19 @@ Partial Class frmMain
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents popListBox As EldaLio.PopUp
-    Friend WithEvents popTVW As EldaLio.PopUp
+    Friend WithEvents popListBox As AlterS.PopUp
+    Friend WithEvents popTVW As AlterS.PopUp
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
-    Friend WithEvents PopPic2 As EldaLio.PopUp
+    Friend WithEvents PopPic2 As AlterS.PopUp
     Friend WithEvents pic2 As System.Windows.Forms.PictureBox
     Friend WithEvents pic1 As System.Windows.Forms.PictureBox
-    Friend WithEvents PopPic1 As EldaLio.PopUp
-    Friend WithEvents popCalendar As EldaLio.PopUp
+    Friend WithEvents PopPic1 As AlterS.PopUp
+    Friend WithEvents popCalendar As AlterS.PopUp
     Friend WithEvents txtCalendar As DemoPopUpVB.TextBoxWithoutStandardPopup
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents DataGrid1 As DemoPopUpVB.DataGridWithoutEdit
     Friend WithEvents DataSet1 As System.Data.DataSet
-    Friend WithEvents PopDataGrid As EldaLio.PopUp
+    Friend WithEvents PopDataGrid As AlterS.PopUp
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -55,17 +55,17 @@ Partial Class frmMain
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.DataGrid1 = New DemoPopUpVB.DataGridWithoutEdit
         Me.txtCalendar = New DemoPopUpVB.TextBoxWithoutStandardPopup
-        Me.popCalendar = New EldaLio.PopUp
-        Me.popTVW = New EldaLio.PopUp
-        Me.PopDataGrid = New EldaLio.PopUp
-        Me.PopPic2 = New EldaLio.PopUp
+        Me.popCalendar = New AlterS.PopUp
+        Me.popTVW = New AlterS.PopUp
+        Me.PopDataGrid = New AlterS.PopUp
+        Me.PopPic2 = New AlterS.PopUp
         Me.TreeView1 = New System.Windows.Forms.TreeView
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.pic2 = New System.Windows.Forms.PictureBox
         Me.pic1 = New System.Windows.Forms.PictureBox
         Me.ListBox1 = New System.Windows.Forms.ListBox
-        Me.PopPic1 = New EldaLio.PopUp
-        Me.popListBox = New EldaLio.PopUp
+        Me.PopPic1 = New AlterS.PopUp
+        Me.popListBox = New AlterS.PopUp
         Me.Label11 = New System.Windows.Forms.Label
         Me.ContextMenu1 = New System.Windows.Forms.ContextMenu
         Me.MenuItem1 = New System.Windows.Forms.MenuItem

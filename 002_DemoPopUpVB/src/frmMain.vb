@@ -1,4 +1,4 @@
-Imports EldaLio
+Imports AlterS
 Public Class frmMain
     Inherits System.Windows.Forms.Form
 
@@ -20,7 +20,7 @@ Public Class frmMain
 #Region "Variables"
 
     Private colNodes As New Collection
-    Public aux As EldaLio.PopUp
+    Public aux As AlterS.PopUp
 
 #End Region
 
@@ -221,7 +221,7 @@ err_hnd:
 
 #End Region
 
-    Private Sub PopUpPics_Notify(ByRef sender As EldaLio.PopUp)
+    Private Sub PopUpPics_Notify(ByRef sender As AlterS.PopUp)
         Dim aform As frmPic = CType(sender.RefToPopUpForm, frmPic)
         Dim gr As Graphics
         Dim rect As Rectangle
@@ -259,7 +259,7 @@ err_hnd:
     End Sub
 
 
-    Private Sub PopUpCalendar_Notify(ByRef sender As EldaLio.PopUp)
+    Private Sub PopUpCalendar_Notify(ByRef sender As AlterS.PopUp)
         Dim aform As frmCalendar = DirectCast(sender.RefToPopUpForm, frmCalendar)
 
         txtCalendar.Text = aform.MonthCalendar1.SelectionStart.ToLongDateString()
@@ -270,7 +270,7 @@ err_hnd:
 
     End Sub
 
-    Private Sub PopUpTVW_Notify(ByRef sender As EldaLio.PopUp)
+    Private Sub PopUpTVW_Notify(ByRef sender As AlterS.PopUp)
         On Error Resume Next
         Dim aform As frmTB = DirectCast(popTVW.RefToPopUpForm, frmTB), nd As TreeNode
 
@@ -351,7 +351,7 @@ err_hnd:
 
     End Sub
 
-    Private Sub popListBox_BeforePopUp(ByRef sender As EldaLio.PopUp) Handles popListBox.BeforePopUp
+    Private Sub popListBox_BeforePopUp(ByRef sender As AlterS.PopUp) Handles popListBox.BeforePopUp
 
         ' Runs before each popup, so the list's popup form is always enabled when shown.
         Dim aF As Form = sender.RefToPopUpForm
