@@ -44,6 +44,8 @@ Namespace Global.AlterS
         ' A form with a public field ParentPopUp gets this control in it, so it can notify and hide.
         Public Sub SetFormToPopUp(ByVal aForm As Form)
             m_PopUpForm = aForm
+            Application.RemoveMessageFilter(Me)
+            Application.AddMessageFilter(Me)
             Dim fld As FieldInfo = aForm.GetType().GetField("ParentPopUp")
             If Not fld Is Nothing Then
                 fld.SetValue(aForm, Me)
@@ -78,13 +80,9 @@ Namespace Global.AlterS
                     System.Threading.Thread.Sleep(15)
                 Next
             End If
-
-            Application.RemoveMessageFilter(Me)
-            Application.AddMessageFilter(Me)
         End Sub
 
         Public Sub HidePopUpForm()
-            Application.RemoveMessageFilter(Me)
             m_PopUpForm.Hide()
         End Sub
 
@@ -99,8 +97,10 @@ Namespace Global.AlterS
             End If
         End Sub
 
-        ' A mouse button pressed on any window of the program but the pop-up form hides it.
+        ' A mouse button pressed on any window of the program but the shown pop-up form hides it.
+        ' The filter stays registered: Mono walks its filter list without a copy.
         Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            If Not m_PopUpForm.Visible Then Return False
             Select Case m.Msg
                 Case WM_LBUTTONDOWN, WM_RBUTTONDOWN, WM_MBUTTONDOWN
                     Dim target As Control = Control.FromChildHandle(m.HWnd)
@@ -110,6 +110,11 @@ Namespace Global.AlterS
             End Select
             Return False
         End Function
+
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Application.RemoveMessageFilter(Me)
+            MyBase.Dispose(disposing)
+        End Sub
 
     End Class
 
