@@ -103,10 +103,18 @@ public class JobTests
 		main.TabControl1.SelectedIndex = 0;
 		Pump();
 		int shown = 0;
-		main.ContextMenu1.Popup += (s, e) => shown++;
-		new Thread(() => { Thread.Sleep(700); Process.Start("xdotool", "key Escape").WaitForExit(); }).Start();
+		bool closed = false;
+		// The menu's own loop runs until Escape, sent from another thread while it stays open.
+		main.ContextMenu1.Popup += (s, e) =>
+		{
+			shown++;
+			new Thread(() =>
+			{
+				for (int i = 0; i < 20 && !closed; i++) { Thread.Sleep(300); Process.Start("xdotool", "key Escape").WaitForExit(); }
+			}).Start();
+		};
 		XClick(main.PictureBox1.PointToScreen(new Point(20, 20)), "3");
-		Pump(40);
+		closed = true;
 		Assert.AreEqual(1, shown);
 		CollectionAssert.AreEqual(new[] { "...", "...", "..." }, main.ContextMenu1.MenuItems.Cast<MenuItem>().Select(m => m.Text));
 	}

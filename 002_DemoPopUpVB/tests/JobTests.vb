@@ -88,14 +88,22 @@ Public Class JobTests
         main.TabControl1.SelectedIndex = 0
         Pump()
         Dim shown As Integer = 0
-        AddHandler main.ContextMenu1.Popup, Sub(s, e) shown += 1
-        Dim escape As New Thread(Sub()
-                                     Thread.Sleep(700)
-                                     Process.Start("xdotool", "key Escape").WaitForExit()
-                                 End Sub)
-        escape.Start()
+        Dim closed As Boolean = False
+        ' The menu's own loop runs until Escape, sent from another thread while it stays open.
+        AddHandler main.ContextMenu1.Popup,
+            Sub(s, e)
+                shown += 1
+                Dim escape As New Thread(Sub()
+                                             For i As Integer = 1 To 20
+                                                 If closed Then Exit For
+                                                 Thread.Sleep(300)
+                                                 Process.Start("xdotool", "key Escape").WaitForExit()
+                                             Next
+                                         End Sub)
+                escape.Start()
+            End Sub
         XClick(main.PictureBox1.PointToScreen(New Point(20, 20)), "3")
-        Pump(40)
+        closed = True
         Assert.AreEqual(1, shown)
         CollectionAssert.AreEqual({"...", "...", "..."}, main.ContextMenu1.MenuItems.Cast(Of MenuItem)().Select(Function(m) m.Text))
     End Sub
