@@ -254,7 +254,8 @@ public class JobTests
 
 	static void PickUser(frmTB users, int index)
 	{
-		Call(users.ListView1, "OnMouseMove", new MouseEventArgs(MouseButtons.None, 0, Middle(users.ListView1.Items[index].Bounds).X, Middle(users.ListView1.Items[index].Bounds).Y, 0));
+		Point p = Middle(users.ListView1.Items[index].Bounds);
+		Call(users.ListView1, "OnMouseMove", new MouseEventArgs(MouseButtons.None, 0, p.X, p.Y, 0));
 		Call(users.ListView1, "OnClick", EventArgs.Empty);
 	}
 
