@@ -571,7 +571,7 @@ namespace Csharp_popupexample
 		private void PopPic_Notify(ref AlterS.PopUp sender)
 		{
 			
-			frmPic apic = (frmPic)sender.RefToPopUpForm;
+			frmPic apic = sender.RefToPopUpForm as frmPic;
 			// The popup is told apart by its designer Name. PopDataGrid also sends this event but
 			// nothing is written back for it.
 			switch(sender.Name)

@@ -352,8 +352,9 @@ namespace Csharp_popupexample
 
 		private void RadioButton_CheckedChanged(object sender, System.EventArgs e)
 		{
-			// CheckedChanged fires for the button losing its check as well as the one gaining it,
-			// so this can run twice per change.
+			// CheckedChanged fires for the button losing its check as well as the one gaining it;
+			// only the one gaining it is used, so this runs once per change.
+			if(!((RadioButton)sender).Checked) return;
 			NewScale = Convert.ToSingle(((RadioButton)sender).Tag.ToString());			
 			if( ParentPopUp != null )
 			{

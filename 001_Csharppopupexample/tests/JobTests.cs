@@ -213,6 +213,7 @@ public class JobTests
 		var pop = (frmDataGrid)main.PopDataGrid.RefToPopUpForm;
 		Assert.IsTrue(pop.Visible);
 		Assert.AreEqual("Author name 4, Book title 96", pop.lblBook.Text);
+		Assert.DoesNotThrow(() => main.PopDataGrid.RaiseEventNotify());
 	}
 
 	[Test]
