@@ -22,12 +22,21 @@ Public Class DataGridWithoutEdit
             Me.Select(Me.CurrentRowIndex)
             SelectedRow = Me.CurrentRowIndex
         End If
+        MyBase.OnCurrentCellChanged(e)
     End Sub
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         Dim HTI As System.Windows.Forms.DataGrid.HitTestInfo
         HTI = Me.HitTest(e.X, e.Y)
-        ' Clicks on the current row skip the base handler and raise MouseDown instead.
+        ' Clicks on the current row skip the base handler and raise MouseDown instead. The MouseDown
+        ' that outside handlers see is raised by Control.OnMouseDown, called here past DataGrid's.
         If HTI.Row = Me.CurrentRowIndex Then
+            Dim ControlOnMouseDown As New Reflection.Emit.DynamicMethod("ControlOnMouseDown", Nothing, {GetType(Control), GetType(MouseEventArgs)}, GetType(Control))
+            Dim IL As Reflection.Emit.ILGenerator = ControlOnMouseDown.GetILGenerator()
+            IL.Emit(Reflection.Emit.OpCodes.Ldarg_0)
+            IL.Emit(Reflection.Emit.OpCodes.Ldarg_1)
+            IL.Emit(Reflection.Emit.OpCodes.Call, GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance))
+            IL.Emit(Reflection.Emit.OpCodes.Ret)
+            ControlOnMouseDown.Invoke(Nothing, New Object() {Me, e})
             RaiseEvent MouseDown(Me, e)
         Else
             MyBase.OnMouseDown(e)

@@ -69,7 +69,7 @@ Public Class frmMain
         PopDataGrid.SetFormToPopUp(aForm)
         PopDataGrid.SetParentObject(DataGrid1)
         PopDataGrid.SmoothAppearance = False
-        aPic.Hide()
+        aForm.Hide()
 
         aForm = New frmCalendar
         popCalendar.SetFormToPopUp(aForm)
@@ -222,7 +222,7 @@ err_hnd:
 #End Region
 
     Private Sub PopUpPics_Notify(ByRef sender As AlterS.PopUp)
-        Dim aform As frmPic = CType(sender.RefToPopUpForm, frmPic)
+        Dim aform As frmPic = TryCast(sender.RefToPopUpForm, frmPic)
         Dim gr As Graphics
         Dim rect As Rectangle
 

@@ -64,9 +64,10 @@ Public Class frmPic
     End Sub
 
     ''' <summary>
-    ''' Also fires for the button being unchecked, so one switch notifies twice.
+    ''' Also fires for the button being unchecked; that one is skipped, so one switch notifies once.
     ''' </summary>
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged, RadioButton2.CheckedChanged, RadioButton3.CheckedChanged, RadioButton4.CheckedChanged, RadioButton5.CheckedChanged
+        If Not sender.Checked Then Exit Sub
         NewScale = sender.tag
         If ParentPopUp Is Nothing Then Exit Sub
         DataExchangeMode = 2

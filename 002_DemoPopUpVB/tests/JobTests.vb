@@ -192,11 +192,16 @@ Public Class JobTests
         grid.CurrentCell = New DataGridCell(2, 0)
         Pump()
         Assert.IsFalse(column.TextBox.Visible)
+        Dim downs As Integer = 0
+        AddHandler grid.MouseDown, Sub(s, e) downs += 1
+        Press(grid, MouseButtons.Left, Middle(grid.GetCellBounds(2, 1)))
+        Assert.AreEqual(1, downs)
 
         Press(grid, MouseButtons.Right, Middle(grid.GetCellBounds(3, 1)))
         Dim pop As frmDataGrid = DirectCast(main.PopDataGrid.RefToPopUpForm, frmDataGrid)
         Assert.IsTrue(pop.Visible)
         Assert.AreEqual("Author name 4, Book title 96", pop.lblBook.Text)
+        Assert.DoesNotThrow(Sub() main.PopDataGrid.RaiseEventNotify())
     End Sub
 
     <Test>
