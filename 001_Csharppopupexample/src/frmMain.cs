@@ -400,20 +400,20 @@ namespace Csharp_popupexample
 
 			// Each popup form is attached to a PopUp and to the control it opens from, then hidden
 			// until it is shown.
-			Form aux = new frmCalendar();
-			popCalendar.SetFormToPopUp(aux);
+			Form aForm = new frmCalendar();
+			popCalendar.SetFormToPopUp(aForm);
 			popCalendar.SetParentObject(txtCalendar);
-			aux.Hide();
+			aForm.Hide();
 
-			aux = new frmTB();
-			popTVW.SetFormToPopUp(aux);
+			aForm = new frmTB();
+			popTVW.SetFormToPopUp(aForm);
 			popTVW.SetParentObject(TreeView1);
-			aux.Hide();
+			aForm.Hide();
 			//--------------
-			aux = new frmTVW();
-			popListBox.SetFormToPopUp(aux);
+			aForm = new frmTVW();
+			popListBox.SetFormToPopUp(aForm);
 			popListBox.SetParentObject(ListBox1);
-			aux.Hide();
+			aForm.Hide();
 			//--------------
 			frmPic apic = new frmPic();
 			PopPic1.SetFormToPopUp(apic);
@@ -431,10 +431,10 @@ namespace Csharp_popupexample
 			apic.Hide();
 			apic.InitParams(1);
 			//--------------
-			aux = new frmDataGrid();
-			PopDataGrid.SetFormToPopUp(aux);
+			aForm = new frmDataGrid();
+			PopDataGrid.SetFormToPopUp(aForm);
 			PopDataGrid.SetParentObject(dataGrid1);
-			aux.Hide();
+			aForm.Hide();
 			//--------------
 
 			AddHandlers();
@@ -561,8 +561,7 @@ namespace Csharp_popupexample
 		/// </summary>
 		private void popListBox_BeforePopUp(ref AlterS.PopUp sender)
 		{
-			Form apic = sender.RefToPopUpForm;
-			apic.Enabled = true;
+			sender.RefToPopUpForm.Enabled = true;
 		}
 
 		/*********************************************
@@ -668,7 +667,7 @@ namespace Csharp_popupexample
 
 		private TreeNode AddNode(TreeView tv, string ParentNodeKey, string Key,string text,int ImageInd)
 		{
-			TreeNode res;
+			TreeNode parentNode;
 			TreeNode currNode=null;
 			try
 			{
@@ -684,12 +683,12 @@ namespace Csharp_popupexample
 				{
 					// A parent key that is not yet in colNodes skips the add and returns null.
 					// Parents must be added before their children.
-					res = (TreeNode)colNodes[ParentNodeKey];
-					if(res != null)
+					parentNode = (TreeNode)colNodes[ParentNodeKey];
+					if(parentNode != null)
 					{
 						// This changes the tree's selection as a side effect. FillTVW sets the
 						// selection it wants only after all nodes are added.
-						tv.SelectedNode = res;
+						tv.SelectedNode = parentNode;
 						currNode = tv.SelectedNode.Nodes.Add(text);
 						currNode.ImageIndex = ImageInd;
 						currNode.SelectedImageIndex = ImageInd;
@@ -704,7 +703,7 @@ namespace Csharp_popupexample
 				// A repeated key makes the Hashtable throw, but the node was already added to the
 				// tree. It is taken out before the exception is rethrown, so the tree and colNodes
 				// keep the same keys.
-				if(err.Message.ToString().StartsWith("Item has already been added."))
+				if(err.Message.StartsWith("Item has already been added."))
 					currNode.Remove();
 				throw(err);
 			}
@@ -719,8 +718,8 @@ namespace Csharp_popupexample
 			System.Data.DataColumn c_AuthorCol = new DataColumn("Author");
 			System.Data.DataColumn c_BookCol = new DataColumn("Book");
 			System.Windows.Forms.DataGridTableStyle tableStyle = new DataGridTableStyle();
-			DataGrid_NO_TextBoxColumn boolCol = new DataGrid_NO_TextBoxColumn();
-			DataGrid_NO_TextBoxColumn numCol = new DataGrid_NO_TextBoxColumn();
+			DataGrid_NO_TextBoxColumn authorColStyle = new DataGrid_NO_TextBoxColumn();
+			DataGrid_NO_TextBoxColumn bookColStyle = new DataGrid_NO_TextBoxColumn();
 
 			t.Columns.Add(c_AuthorCol);
 			t.Columns.Add(c_BookCol);
@@ -738,13 +737,13 @@ namespace Csharp_popupexample
 				r[1]="Book title "+(100-ind);
 				t.Rows.Add(r);
 			}
-			boolCol.HeaderText = "Author";
-			boolCol.MappingName = "Author";
-			boolCol.Width = 90;  
+			authorColStyle.HeaderText = "Author";
+			authorColStyle.MappingName = "Author";
+			authorColStyle.Width = 90;  
 
-			numCol.HeaderText = "Book";
-			numCol.MappingName = "Book";
-			numCol.Width = 100;
+			bookColStyle.HeaderText = "Book";
+			bookColStyle.MappingName = "Book";
+			bookColStyle.Width = 100;
 
 			//table format
 
@@ -760,7 +759,7 @@ namespace Csharp_popupexample
 
 			// Add the column styles to the table style
 				tableStyle.GridColumnStyles.AddRange(
-				new System.Windows.Forms.DataGridColumnStyle[] {boolCol,numCol} );
+				new System.Windows.Forms.DataGridColumnStyle[] {authorColStyle,bookColStyle} );
 
 			//caption
 			this.dataGrid1.CaptionVisible = false;
@@ -782,9 +781,7 @@ namespace Csharp_popupexample
 		{
 			if(e.Button== MouseButtons.Right)
 			{	
-				System.Windows.Forms.DataGrid dg = (System.Windows.Forms.DataGrid)sender;
-				System.Windows.Forms.DataGrid.HitTestInfo hti;
-				hti = dg.HitTest(e.X,e.Y);
+				System.Windows.Forms.DataGrid.HitTestInfo hti = dataGrid1.HitTest(e.X,e.Y);
 				// Only a right-click on a cell or row header opens the popup. A row-header click
 				// keeps the current row, but the popup label shows the clicked row.
 				if(hti.Type == DataGrid.HitTestType.Cell || hti.Type==DataGrid.HitTestType.RowHeader)

@@ -313,7 +313,7 @@ namespace Csharp_popupexample
 			}
 			catch(Exception ex)
 			{
-				MessageBox.Show( this, "Failed to load pictures. DemoPopUpCsharp.Pics." + ((int)NumericUpDown1.Value -1) + ".GIF \n " + ex.Message.ToString(), Application.ProductName.ToString(), MessageBoxButtons.OK, MessageBoxIcon.Warning );
+				MessageBox.Show( this, "Failed to load pictures. DemoPopUpCsharp.Pics." + ((int)NumericUpDown1.Value -1) + ".GIF \n " + ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning );
 			}
 		}
 		#endregion

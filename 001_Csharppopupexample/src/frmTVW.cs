@@ -142,24 +142,22 @@ namespace Csharp_popupexample
 		private void tvw_MouseMove(object sender, MouseEventArgs e)
 		{
 			//select the node the mouse is over
-			Point ClickPoint = new Point(e.X, e.Y);
-			TreeNode RightClickNode = tvw.GetNodeAt(ClickPoint);
-			if(RightClickNode != null ) tvw.SelectedNode = RightClickNode;
+			TreeNode NodeUnderMouse = tvw.GetNodeAt(e.X, e.Y);
+			if(NodeUnderMouse != null ) tvw.SelectedNode = NodeUnderMouse;
 		}
 
 		private void tvw_MouseUp(object sender, System.Windows.Forms.MouseEventArgs e)
 		{
 			//'TreeView' don't use 'Click' -> use 'MouseUp' instead of it.
-			Point ClickPoint = new Point(e.X, e.Y);
 			if( SupressDataExch )
 				SupressDataExch = false;
 			else
 			{
-				TreeNode RightClickNode = tvw.GetNodeAt(ClickPoint);
-				if(RightClickNode == null) return;
+				TreeNode ClickedNode = tvw.GetNodeAt(e.X, e.Y);
+				if(ClickedNode == null) return;
 				// Nodes tagged "R" are group headers, so only untagged command nodes trigger data
 				// exchange.
-				if(RightClickNode.Tag != null) return;
+				if(ClickedNode.Tag != null) return;
 				if(MouseButtons.Left == e.Button)
 				{
 					if(ParentPopUp != null ) 
