@@ -15,8 +15,7 @@ Public Class DataGridWithoutEdit
     ''' </summary>
     Private SelectedRow As Integer = -2
     Protected Overrides Sub OnCurrentCellChanged(ByVal e As EventArgs)
-        If SelectedRow = Me.CurrentRowIndex Then
-        Else
+        If SelectedRow <> Me.CurrentRowIndex Then
             ' Unselect the previous row before selecting the current one.
             If SelectedRow <> -2 Then Me.UnSelect(SelectedRow)
             Me.Select(Me.CurrentRowIndex)

@@ -107,12 +107,8 @@ Public Class frmMain
     Private Sub PictureBox1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
         ' Shows the ordinary context menu when the user right clicks PictureBox1.
 
-        Dim ptXY As New Point
-
         If e.Button = MouseButtons.Right Then
-            ptXY.X = e.X
-            ptXY.Y = e.Y
-            ContextMenu1.Show(PictureBox1, ptXY)
+            ContextMenu1.Show(PictureBox1, New Point(e.X, e.Y))
         End If
 
     End Sub
@@ -210,8 +206,7 @@ Public Class frmMain
 ' Error 457 means colNodes already has this key. The tree node was already added, so it is removed
 ' to keep the tree and colNodes in step. The error is then raised again for the caller.
 err_hnd:
-        Dim iid As Integer = Err.Number
-        If iid = 457 Then
+        If Err.Number = 457 Then
             newnode.Remove()
         End If
         Err.Raise(Err.Number)
@@ -354,8 +349,7 @@ err_hnd:
     Private Sub popListBox_BeforePopUp(ByRef sender As AlterS.PopUp) Handles popListBox.BeforePopUp
 
         ' Runs before each popup, so the list's popup form is always enabled when shown.
-        Dim aF As Form = sender.RefToPopUpForm
-        aF.Enabled = True
+        sender.RefToPopUpForm.Enabled = True
 
         ' "Try your code here" 
     End Sub

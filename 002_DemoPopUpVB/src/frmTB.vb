@@ -24,7 +24,7 @@ Public Class frmTB
 
 
     Private Sub frmTBPopUp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim i As Long
+        Dim i As Integer
         Dim btn As ToolBarButton
 
         'initialize  list
@@ -43,7 +43,7 @@ Public Class frmTB
         ToolBar1.Buttons.Clear()
         For i = 1 To 5
             btn = New ToolBarButton
-            btn.ImageIndex = CType((i - 1), Integer)
+            btn.ImageIndex = i - 1
             ToolBar1.Buttons.Add(btn)
         Next
         ' Button 0 is pushed to match the list filled with index 1.
@@ -57,12 +57,11 @@ Public Class frmTB
 
     Private Sub FillList(ByVal index As Integer)
         Dim i As Integer
-        Dim item As ListViewItem
 
         ListView1.Clear()
         For i = 1 To 25
             ' Fills 25 names, e.g. index 2 gives UK_user1 through UK_user25.
-            ListView1.Items.Add(arrPref(index) & "user" & CType(i, String))
+            ListView1.Items.Add(arrPref(index) & "user" & i)
         Next
 
     End Sub

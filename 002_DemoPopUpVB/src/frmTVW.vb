@@ -67,11 +67,8 @@ Public Class frmTVW
     'only select Node nede current mouse position
     Private Sub tvw_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tvw.MouseMove
         Dim n As TreeNode
-        Dim pnt As Point
-        pnt = New Point
-        pnt.X = e.X : pnt.Y = e.Y
         ' Hovering moves the selection; over empty space the last selection stays.
-        n = tvw.GetNodeAt(pnt)
+        n = tvw.GetNodeAt(e.X, e.Y)
         If Not n Is Nothing Then
             tvw.SelectedNode = n
         End If
@@ -81,16 +78,13 @@ Public Class frmTVW
     'Choose command - MouseUp event  
     Private Sub tvw_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles tvw.MouseUp
         Dim n As TreeNode
-        Dim pnt As Point
-        pnt = New Point
         ' An expand or collapse just before this MouseUp skips one notification, and the flag is
         ' cleared for the next click.
         If SupressDataExch Then
             SupressDataExch = False
             Exit Sub
         End If
-        pnt.X = e.X : pnt.Y = e.Y
-        n = tvw.GetNodeAt(pnt)
+        n = tvw.GetNodeAt(e.X, e.Y)
         If n Is Nothing Then Exit Sub
         If Not n.Tag Is Nothing Then Exit Sub
 
