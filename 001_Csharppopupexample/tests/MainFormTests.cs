@@ -13,7 +13,7 @@ namespace Csharp_popupexample;
 // Drives the real frmMain under Xvfb: right-clicks and clicks go through the controls' own
 // OnMouseDown/OnMouseUp/OnClick, so the handlers that frmMain and the pop-up forms attach run.
 [TestFixture, Apartment(ApartmentState.STA)]
-public class JobTests
+public class MainFormTests
 {
 	const BindingFlags Any = BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance;
 	frmMain main;

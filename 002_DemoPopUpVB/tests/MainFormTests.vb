@@ -6,7 +6,7 @@ Imports NUnit.Framework
 ' Drives the real frmMain under Xvfb: right-clicks and clicks go through the controls' own
 ' OnMouseDown/OnMouseUp/OnClick, so the handlers that frmMain and the pop-up forms join run.
 <TestFixture, Apartment(ApartmentState.STA)>
-Public Class JobTests
+Public Class MainFormTests
     Const AnyMember As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
     Private main As frmMain
 
